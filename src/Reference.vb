@@ -4,6 +4,251 @@ Option Explicit On
 Imports System.Runtime.Serialization
 
 
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+ System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.Runtime.Serialization.DataContractAttribute(Name:="RespuestaTFD", [Namespace]:="http://schemas.datacontract.org/2004/07/TES.TFD.Negocios"),  _
+ System.SerializableAttribute()>  _
+Public Class RespuestaTFD
+    Inherits Object
+    Implements System.Runtime.Serialization.IExtensibleDataObject, System.ComponentModel.INotifyPropertyChanged
+    
+    <System.NonSerializedAttribute()>  _
+    Private extensionDataField As System.Runtime.Serialization.ExtensionDataObject
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private MensajeErrorField As String
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private OperacionExitosaField As Boolean
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private PDFResultadoField As String
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private XMLResultadoField As String
+    
+    <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+    Public Property ExtensionData() As System.Runtime.Serialization.ExtensionDataObject Implements System.Runtime.Serialization.IExtensibleDataObject.ExtensionData
+        Get
+            Return Me.extensionDataField
+        End Get
+        Set
+            Me.extensionDataField = value
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property MensajeError() As String
+        Get
+            Return Me.MensajeErrorField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.MensajeErrorField, value) = false) Then
+                Me.MensajeErrorField = value
+                Me.RaisePropertyChanged("MensajeError")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property OperacionExitosa() As Boolean
+        Get
+            Return Me.OperacionExitosaField
+        End Get
+        Set
+            If (Me.OperacionExitosaField.Equals(value) = false) Then
+                Me.OperacionExitosaField = value
+                Me.RaisePropertyChanged("OperacionExitosa")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property PDFResultado() As String
+        Get
+            Return Me.PDFResultadoField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.PDFResultadoField, value) = false) Then
+                Me.PDFResultadoField = value
+                Me.RaisePropertyChanged("PDFResultado")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property XMLResultado() As String
+        Get
+            Return Me.XMLResultadoField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.XMLResultadoField, value) = false) Then
+                Me.XMLResultadoField = value
+                Me.RaisePropertyChanged("XMLResultado")
+            End If
+        End Set
+    End Property
+    
+    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+    
+    Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+    End Sub
+End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+ System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.Runtime.Serialization.DataContractAttribute(Name:="RespuestaCancelacion", [Namespace]:="http://schemas.datacontract.org/2004/07/TES.TFD.Negocios"),  _
+ System.SerializableAttribute()>  _
+Public Class RespuestaCancelacion
+    Inherits Object
+    Implements System.Runtime.Serialization.IExtensibleDataObject, System.ComponentModel.INotifyPropertyChanged
+    
+    <System.NonSerializedAttribute()>  _
+    Private extensionDataField As System.Runtime.Serialization.ExtensionDataObject
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private MensajeErrorField As String
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private OperacionExitosaField As Boolean
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private XMLAcuseField As String
+    
+    <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+    Public Property ExtensionData() As System.Runtime.Serialization.ExtensionDataObject Implements System.Runtime.Serialization.IExtensibleDataObject.ExtensionData
+        Get
+            Return Me.extensionDataField
+        End Get
+        Set
+            Me.extensionDataField = value
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property MensajeError() As String
+        Get
+            Return Me.MensajeErrorField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.MensajeErrorField, value) = false) Then
+                Me.MensajeErrorField = value
+                Me.RaisePropertyChanged("MensajeError")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property OperacionExitosa() As Boolean
+        Get
+            Return Me.OperacionExitosaField
+        End Get
+        Set
+            If (Me.OperacionExitosaField.Equals(value) = false) Then
+                Me.OperacionExitosaField = value
+                Me.RaisePropertyChanged("OperacionExitosa")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property XMLAcuse() As String
+        Get
+            Return Me.XMLAcuseField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.XMLAcuseField, value) = false) Then
+                Me.XMLAcuseField = value
+                Me.RaisePropertyChanged("XMLAcuse")
+            End If
+        End Set
+    End Property
+    
+    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+    
+    Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+    End Sub
+End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+ System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.Runtime.Serialization.DataContractAttribute(Name:="RespuestaCancelacionAsincrona", [Namespace]:="http://schemas.datacontract.org/2004/07/TES.TFD.Negocios"),  _
+ System.SerializableAttribute()>  _
+Public Class RespuestaCancelacionAsincrona
+    Inherits Object
+    Implements System.Runtime.Serialization.IExtensibleDataObject, System.ComponentModel.INotifyPropertyChanged
+    
+    <System.NonSerializedAttribute()>  _
+    Private extensionDataField As System.Runtime.Serialization.ExtensionDataObject
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private MensajeErrorField As String
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private OperacionExitosaField As Boolean
+    
+    <System.Runtime.Serialization.OptionalFieldAttribute()>  _
+    Private ReferenciaField As String
+    
+    <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+    Public Property ExtensionData() As System.Runtime.Serialization.ExtensionDataObject Implements System.Runtime.Serialization.IExtensibleDataObject.ExtensionData
+        Get
+            Return Me.extensionDataField
+        End Get
+        Set
+            Me.extensionDataField = value
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property MensajeError() As String
+        Get
+            Return Me.MensajeErrorField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.MensajeErrorField, value) = false) Then
+                Me.MensajeErrorField = value
+                Me.RaisePropertyChanged("MensajeError")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property OperacionExitosa() As Boolean
+        Get
+            Return Me.OperacionExitosaField
+        End Get
+        Set
+            If (Me.OperacionExitosaField.Equals(value) = false) Then
+                Me.OperacionExitosaField = value
+                Me.RaisePropertyChanged("OperacionExitosa")
+            End If
+        End Set
+    End Property
+    
+    <System.Runtime.Serialization.DataMemberAttribute()>  _
+    Public Property Referencia() As String
+        Get
+            Return Me.ReferenciaField
+        End Get
+        Set
+            If (Object.ReferenceEquals(Me.ReferenciaField, value) = false) Then
+                Me.ReferenciaField = value
+                Me.RaisePropertyChanged("Referencia")
+            End If
+        End Set
+    End Property
+    
+    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+    
+    Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+    End Sub
+End Class
+
+
 ''' <summary>
 ''' The Name and Namespace must match the service's contract exactly. If either differs, the
 ''' service's elements no longer match these members, and every property comes back at its
@@ -756,6 +1001,56 @@ Public Class RespuestaValidacionRFCNomina
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
     End Sub
 End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+ System.ServiceModel.ServiceContractAttribute(ConfigurationName:="TimbradoFD.IWSTFD")>  _
+Public Interface IWSTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/TimbrarCFDI", ReplyAction:="http://tempuri.org/IWSTFD/TimbrarCFDIResponse")>  _
+    Function TimbrarCFDI(ByVal usuario As String, ByVal password As String, ByVal cadenaXML As String, ByVal referencia As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/CancelarCFDI", ReplyAction:="http://tempuri.org/IWSTFD/CancelarCFDIResponse")>  _
+    Function CancelarCFDI(ByVal usuario As String, ByVal password As String, ByVal rFCEmisor As String, ByVal listaCFDI() As String, ByVal clavePrivada_Base64 As String, ByVal passwordClavePrivada As String) As ValidadorNominaFD.TimbradoFD.RespuestaCancelacion
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/CancelacionAsincrona", ReplyAction:="http://tempuri.org/IWSTFD/CancelacionAsincronaResponse")>  _
+    Function CancelacionAsincrona(ByVal usuario As String, ByVal password As String, ByVal rFCEmisor As String, ByVal listaCFDI() As String, ByVal clavePrivada_Base64 As String, ByVal passwordClavePrivada As String) As ValidadorNominaFD.TimbradoFD.RespuestaCancelacionAsincrona
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/EstatusCancelacionAsincrona", ReplyAction:="http://tempuri.org/IWSTFD/EstatusCancelacionAsincronaResponse")>  _
+    Function EstatusCancelacionAsincrona(ByVal usuario As String, ByVal password As String, ByVal referencia As String) As ValidadorNominaFD.TimbradoFD.RespuestaEstatusCancelacionAsincrona
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/TimbrarCFDTestSectorPrimario", ReplyAction:="http://tempuri.org/IWSTFD/TimbrarCFDTestSectorPrimarioResponse")>  _
+    Function TimbrarCFDTestSectorPrimario(ByVal usuario As String, ByVal password As String, ByVal cadenaXML As String, ByVal referencia As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ObtenerPDF", ReplyAction:="http://tempuri.org/IWSTFD/ObtenerPDFResponse")>  _
+    Function ObtenerPDF(ByVal usuario As String, ByVal password As String, ByVal uUID As String, ByVal LogoBase64 As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ObtenerAcuseEnvio", ReplyAction:="http://tempuri.org/IWSTFD/ObtenerAcuseEnvioResponse")>  _
+    Function ObtenerAcuseEnvio(ByVal usuario As String, ByVal password As String, ByVal uUID As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ObtenerAcuseCancelacion", ReplyAction:="http://tempuri.org/IWSTFD/ObtenerAcuseCancelacionResponse")>  _
+    Function ObtenerAcuseCancelacion(ByVal usuario As String, ByVal password As String, ByVal uUID As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/CambiarPassword", ReplyAction:="http://tempuri.org/IWSTFD/CambiarPasswordResponse")>  _
+    Function CambiarPassword(ByVal usuario As String, ByVal passwordActual As String, ByVal passwordNuevo As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ConsultarComplementoTimbre", ReplyAction:="http://tempuri.org/IWSTFD/ConsultarComplementoTimbreResponse")>  _
+    Function ConsultarComplementoTimbre(ByVal usuario As String, ByVal password As String, ByVal uUID As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ConsultarTimbrePorReferencia", ReplyAction:="http://tempuri.org/IWSTFD/ConsultarTimbrePorReferenciaResponse")>  _
+    Function ConsultarTimbrePorReferencia(ByVal usuario As String, ByVal password As String, ByVal referencia As String) As ValidadorNominaFD.TimbradoFD.RespuestaTFD
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ConsultarCreditos", ReplyAction:="http://tempuri.org/IWSTFD/ConsultarCreditosResponse")>  _
+    Function ConsultarCreditos(ByVal usuario As String, ByVal password As String) As ValidadorNominaFD.TimbradoFD.RespuestaCreditos
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ConsultarComprobantes", ReplyAction:="http://tempuri.org/IWSTFD/ConsultarComprobantesResponse")>  _
+    Function ConsultarComprobantes(ByVal usuario As String, ByVal password As String, ByVal fechaInicial As Date, ByVal fechaFinal As Date, ByVal filaInicial As Integer) As ValidadorNominaFD.TimbradoFD.RespuestaReporte
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ObtenerPaquetesClientes", ReplyAction:="http://tempuri.org/IWSTFD/ObtenerPaquetesClientesResponse")>  _
+    Function ObtenerPaquetesClientes(ByVal LClientes() As String) As Object()
+    
+    <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IWSTFD/ValidarRFCNomina", ReplyAction:="http://tempuri.org/IWSTFD/ValidarRFCNominaResponse")>  _
+    Function ValidarRFCNomina(ByVal usuario As String, ByVal password As String, ByVal rfc As String) As ValidadorNominaFD.TimbradoFD.RespuestaValidacionRFCNomina
+End Interface
 
 ''' <summary>
 ''' Each call below blocks the calling thread until the reply arrives. A SOAP fault surfaces as
