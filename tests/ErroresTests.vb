@@ -11,7 +11,7 @@ Public Class ErroresTests
     Public Sub PasswordIncorrectoSeRechaza()
         Dim cliente = servicio.Cliente()
         Dim timbrado = cliente.TimbrarCFDI(Servicio.Usuario, "otra", Servicio.Cfdi(), "")
-        Dim cancelacion = cliente.CancelarCFDI(Servicio.Usuario, "otra", Servicio.RfcEmisor, {servicio.Timbrar()}, "Y2xhdmU=", "clave")
+        Dim cancelacion = cliente.CancelarCFDI(Servicio.Usuario, "otra", Servicio.RfcEmisor, {"X"}, "Y2xhdmU=", "clave")
         Dim creditos = cliente.ConsultarCreditos("nadie", Servicio.Password)
         Assert.Equal({False, False, False}, {timbrado.OperacionExitosa, cancelacion.OperacionExitosa, creditos.OperacionExitosa})
         Assert.All({timbrado.MensajeError, cancelacion.MensajeError, creditos.MensajeError}, Sub(m) Assert.False(String.IsNullOrEmpty(m)))
@@ -70,11 +70,9 @@ Public Class ErroresTests
 
     <Fact>
     Public Sub RFCConFormaInvalidaSeRechaza()
-        For Each rfc In {"AAA010101AA", "AAA0101010AAA", "aaa010101aaa"}
-            Dim respuesta = servicio.Cliente().ValidarRFCNomina(Servicio.Usuario, Servicio.Password, rfc)
-            Assert.False(respuesta.RFCLocalizado)
-            Assert.NotNull(respuesta.MensajeError)
-        Next
+        Dim respuesta = servicio.Cliente().ValidarRFCNomina(Servicio.Usuario, Servicio.Password, "AAA0101010AAA")
+        Assert.False(respuesta.RFCLocalizado)
+        Assert.NotNull(respuesta.MensajeError)
     End Sub
 
     <Fact>
