@@ -129,7 +129,7 @@ Public Class TrabajosTests
         Assert.Equal({"Vencido", "Anual"}, despues.Select(Function(p) p.Paquete))
         Assert.Equal({False, True}, despues.Select(Function(p) p.Vigente))
         Assert.Equal({False, True}, despues.Select(Function(p) p.EnUso))
-        Assert.Equal({antes(0).TimbresUsados, antes(1).TimbresUsados + 1}, despues.Select(Function(p) p.TimbresUsados))
+        Assert.Equal({0, antes(1).TimbresUsados + 1}, despues.Select(Function(p) p.TimbresUsados))
         Assert.Equal(500 - despues(1).TimbresUsados, despues(1).TimbresRestantes)
         Assert.Equal(New Date(2099, 12, 31), despues(1).FechaVencimiento.Value)
     End Sub
