@@ -7,6 +7,7 @@ Public Class ServicioWSTFD
 
     Private Const Credenciales As String = "Usuario o contraseña incorrectos"
     Private Const FilasPorPagina As Integer = 100
+    Private Const FormatoFecha As String = "yyyy-MM-ddTHH:mm:ss"
     Private Shared ReadOnly Tfd As XNamespace = "http://www.sat.gob.mx/TimbreFiscalDigital"
 
     Private Class Timbre
@@ -86,7 +87,7 @@ Public Class ServicioWSTFD
         Dim uuid = Guid.NewGuid().ToString().ToUpperInvariant()
         Dim complemento = New XElement(Tfd + "TimbreFiscalDigital", New XAttribute(XNamespace.Xmlns + "tfd", Tfd),
             New XAttribute("Version", "1.1"), New XAttribute("UUID", uuid),
-            New XAttribute("FechaTimbrado", fecha.ToString("yyyy-MM-ddTHH:mm:ss")), New XAttribute("SelloCFD", If(raiz.@Sello, "")))
+            New XAttribute("FechaTimbrado", fecha.ToString(FormatoFecha)), New XAttribute("SelloCFD", If(raiz.@Sello, "")))
         If raiz.Element(ns + "Complemento") Is Nothing Then raiz.Add(New XElement(ns + "Complemento"))
         raiz.Element(ns + "Complemento").Add(complemento)
         timbre = New Timbre With {.UUID = uuid, .Fecha = fecha, .RfcEmisor = raiz.Element(ns + "Emisor")?.@Rfc,
@@ -122,7 +123,7 @@ Public Class ServicioWSTFD
 
     ''' <summary>Cancels the user's UUIDs of rFCEmisor and returns the acuse with each UUID's status.</summary>
     Private Function Cancelar(usuario As String, rFCEmisor As String, listaCFDI() As String) As String
-        Dim acuse = <Acuse RfcEmisor=<%= rFCEmisor %> Fecha=<%= Date.Now.ToString("yyyy-MM-ddTHH:mm:ss") %>/>
+        Dim acuse = <Acuse RfcEmisor=<%= rFCEmisor %> Fecha=<%= Date.Now.ToString(FormatoFecha) %>/>
         Dim cancelados As New List(Of Timbre)
         For Each uuid In If(listaCFDI, {})
             Dim t = Buscar(usuario, uuid)
@@ -163,7 +164,7 @@ Public Class ServicioWSTFD
         Dim t = Buscar(usuario, uUID)
         If t Is Nothing Then Return Rechazo(Of RespuestaTFD)("UUID desconocido: " & uUID)
         Dim lineas = {"CFDI " & t.UUID, "Emisor: " & t.RfcEmisor, "Receptor: " & t.RfcReceptor,
-            "Fecha de timbrado: " & t.Fecha.ToString("yyyy-MM-ddTHH:mm:ss"), "Total: " & t.Total}
+            "Fecha de timbrado: " & t.Fecha.ToString(FormatoFecha), "Total: " & t.Total}
         Return Exito(pdf:=Convert.ToBase64String(Pdf(lineas)))
     End Function
 
@@ -191,7 +192,7 @@ Public Class ServicioWSTFD
         If Cuenta(usuario, password) Is Nothing Then Return Rechazo(Of RespuestaTFD)(Credenciales)
         Dim t = Buscar(usuario, uUID)
         If t Is Nothing Then Return Rechazo(Of RespuestaTFD)("UUID desconocido: " & uUID)
-        Dim acuse = <AcuseEnvio UUID=<%= t.UUID %> RfcEmisor=<%= t.RfcEmisor %> FechaTimbrado=<%= t.Fecha.ToString("yyyy-MM-ddTHH:mm:ss") %> Estatus="Recibido"/>
+        Dim acuse = <AcuseEnvio UUID=<%= t.UUID %> RfcEmisor=<%= t.RfcEmisor %> FechaTimbrado=<%= t.Fecha.ToString(FormatoFecha) %> Estatus="Recibido"/>
         Return Exito(acuse.ToString())
     End Function
 
