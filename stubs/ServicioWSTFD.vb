@@ -49,6 +49,12 @@ Public Class ServicioWSTFD
         Return timbres.FirstOrDefault(Function(t) t.Usuario = usuario AndAlso String.Equals(t.UUID, uuid, StringComparison.OrdinalIgnoreCase))
     End Function
 
+    ''' <summary>The user's stamp under referencia; an empty referencia matches none.</summary>
+    Private Function PorReferencia(usuario As String, referencia As String) As Timbre
+        If String.IsNullOrEmpty(referencia) Then Return Nothing
+        Return timbres.FirstOrDefault(Function(t) t.Usuario = usuario AndAlso t.Referencia = referencia)
+    End Function
+
     Private Shared Function Restantes(paquete As XElement) As Integer
         Return CInt(paquete.@Timbres) - CInt(paquete.@TimbresUsados)
     End Function
@@ -99,9 +105,7 @@ Public Class ServicioWSTFD
     Public Function TimbrarCFDI(usuario As String, password As String, cadenaXML As String, referencia As String) As RespuestaTFD Implements IWSTFD.TimbrarCFDI
         Dim c = Cuenta(usuario, password)
         If c Is Nothing Then Return Rechazo(Of RespuestaTFD)(Credenciales)
-        If Not String.IsNullOrEmpty(referencia) AndAlso timbres.Any(Function(t) t.Usuario = usuario AndAlso t.Referencia = referencia) Then
-            Return Rechazo(Of RespuestaTFD)("La referencia " & referencia & " ya fue usada")
-        End If
+        If PorReferencia(usuario, referencia) IsNot Nothing Then Return Rechazo(Of RespuestaTFD)("La referencia " & referencia & " ya fue usada")
         Dim paquete = EnUso(c)
         If paquete Is Nothing Then Return Rechazo(Of RespuestaTFD)("No quedan timbres en un paquete vigente")
         Dim timbre As Timbre = Nothing
@@ -219,7 +223,7 @@ Public Class ServicioWSTFD
 
     Public Function ConsultarTimbrePorReferencia(usuario As String, password As String, referencia As String) As RespuestaTFD Implements IWSTFD.ConsultarTimbrePorReferencia
         If Cuenta(usuario, password) Is Nothing Then Return Rechazo(Of RespuestaTFD)(Credenciales)
-        Dim t = timbres.FirstOrDefault(Function(x) x.Usuario = usuario AndAlso Not String.IsNullOrEmpty(referencia) AndAlso x.Referencia = referencia)
+        Dim t = PorReferencia(usuario, referencia)
         Return If(t Is Nothing, Rechazo(Of RespuestaTFD)("Referencia desconocida: " & referencia), Exito(t.Xml))
     End Function
 
